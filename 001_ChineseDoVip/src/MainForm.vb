@@ -43,6 +43,51 @@ Public Class MainForm
 
     End Sub
 
+    Private Sub NewBtn1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        Try
+            ' While a run is active, this button only pauses or resumes it.
+            If Not AppIsRun Then
+                ListI = 0
+                NoRegNum = 0
+                NewListView1.clear()
+                NewListView2.clear()
+                ' Every early exit below sets the flag back, or the next click would be read as a pause.
+                AppIsRun = True
+                Dim P1 As String = ReplaceK(ComBox4._MyLabelT)
+                Dim P2 As String = ReplaceK(ComBox1._MyLabelT)
+                If P1 = "字符长度" Or P2 = "字符长度" Then
+                    MsgBox("请选择字符长度")
+                    AppIsRun = False
+                    Exit Sub
+                End If
+                Dim P3 As String = ComBox2._MyLabelT
+                If P3 = "组合方式" Then
+                    MsgBox("请选择组合方式")
+                    AppIsRun = False
+                    Exit Sub
+                End If
+                GR = New ByGroup(P1, P2, P3, LCase(MyComo1._selDo))
+                AddHandler GR.MyEvent, AddressOf MyRule_MyEvent
+                AddHandler GR.MyEnd, AddressOf EndQuery
+                MyDelegate = New System.Threading.ThreadStart(AddressOf GR.Gabb)
+                MyThread = New System.Threading.Thread(MyDelegate)
+                MyThread.Start()
+                NewBtn1._bIco = My.Resources.playback_pause_icon_32
+                NewBtn1._MyLabelT = "暂停"
+                rulePause = False
+            ElseIf Not rulePause Then
+                NewBtn1._bIco = My.Resources.playback_play_icon_32
+                NewBtn1._MyLabelT = "继续"
+                rulePause = True
+            Else
+                NewBtn1._bIco = My.Resources.playback_pause_icon_32
+                NewBtn1._MyLabelT = "暂停"
+                rulePause = False
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
     Private Sub NewBtn1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn1.Load
     End Sub
 

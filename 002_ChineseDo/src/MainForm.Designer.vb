@@ -41,7 +41,7 @@ Partial Class MainForm
         'NewBtn3
         '
         Me.NewBtn3._bIco = CType(resources.GetObject("NewBtn3._bIco"), System.Drawing.Image)
-        Me.NewBtn3._MyLabelT = "保存未注册域名"
+        Me.NewBtn3._MyLabelT = "保存已注册域名"
         Me.NewBtn3.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.NewBtn3.BackgroundImage = CType(resources.GetObject("NewBtn3.BackgroundImage"), System.Drawing.Image)
         Me.NewBtn3.Location = New System.Drawing.Point(719, 59)

@@ -164,13 +164,13 @@ Public Class MainForm
     End Sub
 
     Private Sub NewBtn3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn3.Click
-        NewListView1.SaveCsv("未注册域名")
+        NewListView1.SaveCsv("已注册域名")
     End Sub
 
 
 
     Private Sub NewBtn4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn4.Click
-        NewListView2.SaveCsv("已注册域名")
+        NewListView2.SaveCsv("未注册域名")
     End Sub
 
 #Region "获取参数"
