@@ -56,7 +56,8 @@ Public Class ByGroup
         Return r
     End Function
 
-    Shared Function Syllables(ByVal len As String) As String()
+    ''' <summary>The table's syllables of one length, named as in the length lists.</summary>
+    Public Shared Function Syllables(ByVal len As String) As String()
         Dim n As Integer = Array.IndexOf(Lengths, len) + 2
         Return Pinyin.Split(" "c).Where(Function(s) s.Length = n).ToArray()
     End Function
