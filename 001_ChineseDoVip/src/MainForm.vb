@@ -138,7 +138,7 @@ Public Class MainForm
     End Sub
     Private Sub EndFill(ByVal str As String)
         Try
-            NewBtn1._bIco = My.Resources.playback_play_icon_16
+            NewBtn1._bIco = My.Resources.playback_play_icon_32
             NewBtn1._MyLabelT = "开始"
             rulePause = False
         Catch ex As Exception
@@ -152,7 +152,7 @@ Public Class MainForm
 
     Private Sub NewBtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn2.Click
       
-            NewBtn1._bIco = My.Resources.playback_play_icon_16
+            NewBtn1._bIco = My.Resources.playback_play_icon_32
             NewBtn1._MyLabelT = "开始"
             ' The button is reset at once, without waiting for the query to stop.
             AppIsRun = False

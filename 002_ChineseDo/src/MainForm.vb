@@ -152,7 +152,7 @@ Public Class MainForm
 
 
     Private Sub NewBtn2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn2.Click
-        NewBtn1._bIco = My.Resources.playback_play_icon_16
+        NewBtn1._bIco = My.Resources.playback_play_icon_32
         NewBtn1._MyLabelT = "开始"
         ' Clearing AppIsRun ends the run. rulePause is left as it is here and is reset when the
         ' next run starts.
