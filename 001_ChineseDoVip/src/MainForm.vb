@@ -16,7 +16,7 @@ Public Class MainForm
         AddHandler NewBtn1.Click, AddressOf NewBtn1_Click
     End Sub
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         '设置标题文字
         Me.Text = Soft_Name
         Me.MaximizedBounds = Screen.PrimaryScreen.WorkingArea
@@ -118,7 +118,7 @@ Public Class MainForm
                 NewListView1._WiList = ldata
             Else
                 NoRegNum += 1
-                ' The last cell text must match the check in ListViewNF2_ItemSelect, or clicks
+                ' The last cell text must match the check in NewListView2_ItemSelect, or clicks
                 ' will not open the registration page.
                 Dim ldata() As String = New String() {NoRegNum, D.Dname, D.IsReg, "点击注册"}
                 NewListView2._WiList = ldata
@@ -144,7 +144,7 @@ Public Class MainForm
         Catch ex As Exception
         End Try
     End Sub
-    Private Sub ListViewNF2_ItemSelect(ByVal d As DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
+    Private Sub NewListView2_ItemSelect(ByVal d As DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
         If NowAct = "点击注册" Then
             Call OpenUrl(DoReg_Page & d.Dname)
         End If
@@ -171,10 +171,7 @@ Public Class MainForm
     Private Sub NewBtn3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn3.Load
     End Sub
 
-    ''' <summary>
-    ''' Handles the Click event despite its name.
-    ''' </summary>
-    Private Sub NewBtn4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn4.Click
+    Private Sub NewBtn4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn4.Click
         '保存未注册域名
         NewListView2.SaveCsv("未注册域名")
       

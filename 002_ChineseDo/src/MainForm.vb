@@ -13,7 +13,7 @@ Public Class MainForm
     Public Delegate Sub DelegateHandlerLi(ByVal str As ArrayList)
     Public Delegate Sub SetTxt(ByVal lab As String, ByVal str As String)
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub MainForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             ' This keeps a maximized window inside the working area, leaving the taskbar
             ' uncovered.
@@ -142,7 +142,7 @@ Public Class MainForm
 
     End Sub
 
-    Private Sub ListViewNF2_ItemSelect(ByVal D As DoLib.DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
+    Private Sub NewListView2_ItemSelect(ByVal D As DoLib.DoInfo, ByVal NowAct As String) Handles NewListView2.ItemSelect
         If NowAct = "点击注册" Then
             ' The link is DoReg_Page followed by the domain name. It stays empty until the
             ' settings file has supplied it.
@@ -169,7 +169,7 @@ Public Class MainForm
 
 
 
-    Private Sub NewBtn4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn4.Click
+    Private Sub NewBtn4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NewBtn4.Click
         NewListView2.SaveCsv("未注册域名")
     End Sub
 
