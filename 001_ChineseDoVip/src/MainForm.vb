@@ -25,11 +25,9 @@ Public Class MainForm
         NewListView1.AddTit("序号|域名|查询结果|注册时间|更新时间|到期时间")
         NewListView2.AddTit("序号|域名|查询结果|立即注册")
         Dim dod As New domain
-        Dim domStr As String = dod.SuffStr
         ' The suffix string is pipe-separated but the combo expects commas, e.g. "COM|NET" becomes
         ' "COM,NET".
-        domStr = domStr.Replace("|", ",")
-        MyComo1._CmList = domStr
+        MyComo1._CmList = dod.SuffStr.Replace("|", ",")
         Try
             ' A bad address here is ignored so the form still opens.
             WebBox1._Url = Ad_Url
@@ -124,8 +122,6 @@ Public Class MainForm
                 NewListView2._WiList = ldata
             End If
         Catch ex As Exception
-            Dim aaa = ex
-            aaa = Nothing
         End Try
 
     End Sub

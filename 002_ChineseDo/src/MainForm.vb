@@ -108,10 +108,9 @@ Public Class MainForm
 
     Private Sub MyRule_MyEvent(ByVal re As DoLib.DoInfo)
         Try
-            Dim d As New DelegateHandler(AddressOf FillList)
             ' Invoke runs FillList on the UI thread, because the list controls may only be touched
             ' there. It blocks the caller until the row has been added.
-            Me.Invoke(d, re)
+            Me.Invoke(New DelegateHandler(AddressOf FillList), re)
         Catch ex As Exception
 
         End Try
@@ -136,7 +135,6 @@ Public Class MainForm
                 Me.NewListView2._WiList = txtLi
             End If
         Catch ex As Exception
-            ex = Nothing
 
         End Try
 
@@ -190,8 +188,7 @@ Public Class MainForm
     End Sub
 
     Private Sub GetAll_MyReturn(ByVal lab As String, ByVal re As String)
-        Dim d As New SetTxt(AddressOf SetTxtBox)
-        Me.Invoke(d, lab, re)
+        Me.Invoke(New SetTxt(AddressOf SetTxtBox), lab, re)
     End Sub
 
     Private Sub SetTxtBox(ByVal lab As String, ByVal str As String)
@@ -207,7 +204,7 @@ Public Class MainForm
             End Select
 
         Catch ex As Exception
-            MsgBox(ex.Message.ToString)
+            MsgBox(ex.Message)
         End Try
 
     End Sub
